@@ -8,8 +8,7 @@ Public Class Form1
     ''' at run time.
     ''' </summary>
     Public Sub AddUACShield(ByVal Tool As Object, ByVal width As Integer, ByVal height As Integer)
-        Dim i = SystemIcons.Shield
-        Dim newicon As New Icon(i, 16, 16)
+        Dim newicon As New Icon(SystemIcons.Shield, 16, 16)
         Dim uacshield = Bitmap.FromHicon(newicon.Handle)
         Tool.Image = uacshield
         ' PictureBox has no ImageAlign, so this late-bound set throws for it; the empty Catch lets
